@@ -473,6 +473,36 @@ Public Class Refactor
         Return context.font_svg1.Where(Function(x) x.code >= FromId).Take(Qty).ToList.Last.code
     End Function
 
+    Private Sub GetDefs(context As iswaEntities, DefsText As StringBuilder, FromCode As Integer, ToCode As Integer, Tiny As Boolean)
+        GetDefs(context, DefsText, context.font_svg1_symbols.Where(Function(x) x.code >= FromCode AndAlso x.code <= ToCode), Tiny)
+    End Sub
+
+    Private Sub GetDefs(context As iswaEntities, DefsText As StringBuilder, Codes As Integer(), Tiny As Boolean)
+        Dim CodeList = Codes.Select(Function(x) CLng(x)).ToList
+        GetDefs(context, DefsText, context.font_svg1_symbols.Where(Function(x) CodeList.Contains(x.code)), Tiny)
+    End Sub
+
+    ''' <summary>
+    ''' Appends the definitions that the symbols' "#c{code}" use tags need, each once: the parts
+    ''' that font_svg1_bfp links to their base fills, the base fills, then the symbols.
+    ''' </summary>
+    Private Sub GetDefs(context As iswaEntities, DefsText As StringBuilder, Symbols As IQueryable(Of font_svg1_symbols), Tiny As Boolean)
+        Dim BaseFills = From basefill In context.font_svg1_basefills
+                        Where Symbols.Any(Function(x) x.bfid = basefill.bfid)
+        Dim Parts = From part In context.font_svg1_parts
+                    Where context.font_svg1_bfp.Any(Function(x) x.partid = part.partid AndAlso
+                                                        BaseFills.Any(Function(y) y.bfid = x.bfid))
+        For Each Definition In Parts.Select(Function(x) x.xml).ToList _
+                        .Concat(BaseFills.Select(Function(x) x.xml).ToList) _
+                        .Concat(Symbols.Select(Function(x) x.xml).ToList)
+            DefsText.Append(Definition)
+        Next
+        ' The rows were stored shortened when Tiny.
+        If Tiny Then
+            Lengthen(DefsText)
+        End If
+    End Sub
+
 #Region "Export DB"
     Private Sub BtnExport_Click(sender As Object, e As EventArgs) Handles BtnExport.Click
 
@@ -621,6 +651,7 @@ Public Class Refactor
             Tx.Commit()
             MessageBox.Show("Finished")
         Else
+            Tx.Rollback()
             MessageBox.Show("From Code and To Code must be Integers")
 
         End If
@@ -800,7 +831,7 @@ Public Class Refactor
             MainDocText.Append(" ")
             MainDocText.Append((count) * 50)
             MainDocText.Append(")"">")
-            MainDocText.Append(part)
+            MainDocText.Append(Lengthen(part))
             MainDocText.Append("</g>")
 
         Next
