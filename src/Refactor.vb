@@ -487,14 +487,15 @@ Public Class Refactor
     ''' that font_svg1_bfp links to their base fills, the base fills, then the symbols.
     ''' </summary>
     Private Sub GetDefs(context As iswaEntities, DefsText As StringBuilder, Symbols As IQueryable(Of font_svg1_symbols), Tiny As Boolean)
-        Dim BaseFills = From basefill In context.font_svg1_basefills
-                        Where Symbols.Any(Function(x) x.bfid = basefill.bfid)
-        Dim Parts = From part In context.font_svg1_parts
-                    Where context.font_svg1_bfp.Any(Function(x) x.partid = part.partid AndAlso
-                                                        BaseFills.Any(Function(y) y.bfid = x.bfid))
-        For Each Definition In Parts.Select(Function(x) x.xml).ToList _
-                        .Concat(BaseFills.Select(Function(x) x.xml).ToList) _
-                        .Concat(Symbols.Select(Function(x) x.xml).ToList)
+        Dim SymbolRows = Symbols.ToList
+        Dim BfIds = New HashSet(Of Long?)(From symbol In SymbolRows Select symbol.bfid)
+        Dim PartIds = New HashSet(Of Long?)(From bfp In context.font_svg1_bfp.AsEnumerable
+                                            Where BfIds.Contains(bfp.bfid) Select bfp.partid)
+        For Each Definition In (From part In context.font_svg1_parts.AsEnumerable
+                                Where PartIds.Contains(part.partid) Select part.xml) _
+                        .Concat(From basefill In context.font_svg1_basefills.AsEnumerable
+                                Where BfIds.Contains(basefill.bfid) Select basefill.xml) _
+                        .Concat(From symbol In SymbolRows Select symbol.xml)
             DefsText.Append(Definition)
         Next
         ' The rows were stored shortened when Tiny.
