@@ -15,30 +15,32 @@ Public Class Refactor
 
     'Refactor and make a test page
     Private Sub btnRefactor_Click(sender As Object, e As EventArgs) Handles btnRefactor.Click
-        Dim frm As New iswaEntities
-        Dim FromId As Integer = 1
-        Dim Qty As Integer = 40000
-        Dim Tiny As Boolean = True
-        ' ResetDatabase runs before the transaction is begun, so its deletes and the reload from
-        ' font_svg1_original are not rolled back if a later step fails.
-        ResetDatabase(frm)
-        frm.SaveChanges()
-        If frm.Connection.State <> ConnectionState.Open Then
-            frm.Connection.Open()
-        End If
-        ' The connection is opened first so that every SaveChanges in the passes runs on it,
-        ' inside this one transaction.
-        Dim Tx = frm.Connection.BeginTransaction
-        ' The passes must run in this order. Each pass re-queries font_svg1 and reads the glyph
-        ' text the previous pass rewrote. RefactorBaseFills reads the codeparts rows saved by
-        ' RefactorParts, and RefactorSymbols reads the bfid set by RefactorBaseFills.
-        RefactorParts(frm, FromId, Qty, Tiny)
-        RefactorBaseFills(frm, FromId, Qty, Tiny)
-        RefactorSymbols(frm, FromId, Qty, Tiny)
-        MakeTestPage(frm, "test.svg", FromId, Qty, Tiny)
-        frm.SaveChanges()
-        Tx.Commit()
-        MessageBox.Show("Finished")
+        Using frm As New iswaEntities
+            Dim FromId As Integer = 1
+            Dim Qty As Integer = 40000
+            Dim Tiny As Boolean = True
+            ' ResetDatabase runs before the transaction is begun, so its deletes and the reload from
+            ' font_svg1_original are not rolled back if a later step fails.
+            ResetDatabase(frm)
+            frm.SaveChanges()
+            If frm.Connection.State <> ConnectionState.Open Then
+                frm.Connection.Open()
+            End If
+            ' The connection is opened first so that every SaveChanges in the passes runs on it,
+            ' inside this one transaction.
+            Using Tx = frm.Connection.BeginTransaction
+                ' The passes must run in this order. Each pass re-queries font_svg1 and reads the glyph
+                ' text the previous pass rewrote. RefactorBaseFills reads the codeparts rows saved by
+                ' RefactorParts, and RefactorSymbols reads the bfid set by RefactorBaseFills.
+                RefactorParts(frm, FromId, Qty, Tiny)
+                RefactorBaseFills(frm, FromId, Qty, Tiny)
+                RefactorSymbols(frm, FromId, Qty, Tiny)
+                MakeTestPage(frm, "test.svg", FromId, Qty, Tiny)
+                frm.SaveChanges()
+                Tx.Commit()
+                MessageBox.Show("Finished")
+            End Using
+        End Using
     End Sub
 
     Private Sub ResetDatabase(context As iswaEntities)
@@ -179,8 +181,8 @@ Public Class Refactor
         ' Returning the non-generic IQueryable makes each row an Object, so glyph, code and bfid
         ' are bound at run time, and a wrong member name fails only when the loop runs. Each pass
         ' re-runs this query, and since each pass saved its changes, it sees the previous pass's
-        ' edits.
-        Return context.font_svg1.Where(Function(x) x.code >= FromID).Take(Qty)
+        ' edits. The rows are taken in code order, so every pass takes the same rows.
+        Return context.font_svg1.Where(Function(x) x.code >= FromID).OrderBy(Function(x) x.code).Take(Qty)
     End Function
 
 #End Region
@@ -468,9 +470,9 @@ Public Class Refactor
     End Sub
 
     Private Function GetLastId(context As iswaEntities, FromId As Integer, Qty As Integer) As Integer
-        ' Last throws InvalidOperationException when no row has code >= FromId. The filter and
+        ' Last throws InvalidOperationException when no row has code >= FromId. The filter, order and
         ' Take match GetRowstoRefactor so the test page covers the refactored rows.
-        Return context.font_svg1.Where(Function(x) x.code >= FromId).Take(Qty).ToList.Last.code
+        Return context.font_svg1.Where(Function(x) x.code >= FromId).OrderBy(Function(x) x.code).Take(Qty).ToList.Last.code
     End Function
 
     Private Sub GetDefs(context As iswaEntities, DefsText As StringBuilder, FromCode As Integer, ToCode As Integer, Tiny As Boolean)
@@ -507,17 +509,19 @@ Public Class Refactor
 #Region "Export DB"
     Private Sub BtnExport_Click(sender As Object, e As EventArgs) Handles BtnExport.Click
 
-        Dim context As New iswaEntities
-        context.SaveChanges()
-        If context.Connection.State <> ConnectionState.Open Then
-            context.Connection.Open()
-        End If
-        Dim Tx = context.Connection.BeginTransaction
-        ExportParts(context)
-        ExportBaseFills(context)
-        ExportSymbols(context)
-        Tx.Commit()
-        MessageBox.Show("Finished")
+        Using context As New iswaEntities
+            context.SaveChanges()
+            If context.Connection.State <> ConnectionState.Open Then
+                context.Connection.Open()
+            End If
+            Using Tx = context.Connection.BeginTransaction
+                ExportParts(context)
+                ExportBaseFills(context)
+                ExportSymbols(context)
+                Tx.Commit()
+                MessageBox.Show("Finished")
+            End Using
+        End Using
     End Sub
     Private Sub ExportParts(context As iswaEntities)
         Dim partstable = context.font_svg1_parts
@@ -638,24 +642,26 @@ Public Class Refactor
 
     'Get all the symbols with svg tage 
     Private Sub BtnGetSymbols_Click(sender As Object, e As EventArgs) Handles BtnGetSymbols.Click
-        Dim context As New iswaEntities
-        If Not context.Connection.State = ConnectionState.Open Then
-            context.Connection.Open()
-        End If
-        Dim Tx = context.Connection.BeginTransaction
-        ' IsNumeric also accepts decimals, and CType rounds them to the nearest even integer:
-        ' "2.5" becomes 2 and "3.5" becomes 4.
-        If IsNumeric(TBFrom.Text) AndAlso IsNumeric(TBTo.Text) Then
-            Dim FromCode As Integer = CType(TBFrom.Text, Integer)
-            Dim ToCode As Integer = CType(TBTo.Text, Integer)
-            GetSymbols(context, FromCode, ToCode)
-            Tx.Commit()
-            MessageBox.Show("Finished")
-        Else
-            Tx.Rollback()
-            MessageBox.Show("From Code and To Code must be Integers")
+        Using context As New iswaEntities
+            If Not context.Connection.State = ConnectionState.Open Then
+                context.Connection.Open()
+            End If
+            Using Tx = context.Connection.BeginTransaction
+                ' IsNumeric also accepts decimals, and CType rounds them to the nearest even integer:
+                ' "2.5" becomes 2 and "3.5" becomes 4.
+                If IsNumeric(TBFrom.Text) AndAlso IsNumeric(TBTo.Text) Then
+                    Dim FromCode As Integer = CType(TBFrom.Text, Integer)
+                    Dim ToCode As Integer = CType(TBTo.Text, Integer)
+                    GetSymbols(context, FromCode, ToCode)
+                    Tx.Commit()
+                    MessageBox.Show("Finished")
+                Else
+                    Tx.Rollback()
+                    MessageBox.Show("From Code and To Code must be Integers")
 
-        End If
+                End If
+            End Using
+        End Using
     End Sub
 
     Private Sub GetSymbols(context As iswaEntities, FromCode As Integer, ToCode As Integer)
@@ -716,26 +722,28 @@ Public Class Refactor
     End Sub
 
     Private Sub BtnGetSymbolsArray_Click(sender As Object, e As EventArgs) Handles BtnGetSymbolsArray.Click
-        Dim context As New iswaEntities
-        If Not context.Connection.State = ConnectionState.Open Then
-            context.Connection.Open()
-        End If
-        Dim Tx = context.Connection.BeginTransaction
-        Dim Codes As String() = TBCodes.Text.Split(CType(",", Char()))
-        ' The array keeps one slot per comma-separated item. Skipped non-numeric items leave
-        ' trailing zeros that are passed on; for example, "1,x,3" gives {1, 3, 0}.
-        Dim IntCodes(Codes.Length - 1) As Integer
-        Dim counter As Integer = 0
-        For Each item In Codes
-            If IsNumeric(item) Then
-                IntCodes(counter) = CType(item, Integer)
-                counter += 1
+        Using context As New iswaEntities
+            If Not context.Connection.State = ConnectionState.Open Then
+                context.Connection.Open()
             End If
+            Using Tx = context.Connection.BeginTransaction
+                Dim Codes As String() = TBCodes.Text.Split(CType(",", Char()))
+                ' The array keeps one slot per comma-separated item. Skipped non-numeric items leave
+                ' trailing zeros that are passed on; for example, "1,x,3" gives {1, 3, 0}.
+                Dim IntCodes(Codes.Length - 1) As Integer
+                Dim counter As Integer = 0
+                For Each item In Codes
+                    If IsNumeric(item) Then
+                        IntCodes(counter) = CType(item, Integer)
+                        counter += 1
+                    End If
 
-        Next
-        GetSymbolsArray(context, IntCodes)
-        MessageBox.Show("Finished")
-        Tx.Commit()
+                Next
+                GetSymbolsArray(context, IntCodes)
+                MessageBox.Show("Finished")
+                Tx.Commit()
+            End Using
+        End Using
     End Sub
 
     Private Sub GetSymbolsArray(context As iswaEntities, Codes As Integer())
@@ -794,59 +802,61 @@ Public Class Refactor
     End Sub
 
     Private Sub BtnParts_Click(sender As Object, e As EventArgs) Handles BtnParts.Click
-        Dim context As New iswaEntities
-        If Not context.Connection.State = ConnectionState.Open Then
-            context.Connection.Open()
-        End If
-        Dim Tx = context.Connection.BeginTransaction
-        Dim TheParts = From partstable In context.font_svg1_parts.Distinct
-                        Select partstable.xml
-        Dim DefsText As New StringBuilder
-        Dim MainDocText As New StringBuilder
-        Dim HeaderText As StringBuilder = New StringBuilder
-        HeaderText.Append("<?xml version=""1.0"" encoding=""UTF-8"" standalone=""no""?> ")
-        HeaderText.Append("<svg ")
-        HeaderText.Append("xmlns:svg = ""http://www.w3.org/2000/svg"" ")
-        HeaderText.Append("xmlns = ""http://www.w3.org/2000/svg"" ")
-        HeaderText.Append("xmlns:xlink = ""http://www.w3.org/1999/xlink"" ")
-        HeaderText.Append("width = ""100"" ")
-        HeaderText.Append("height = """)
-        ' Count runs its own query, separate from the loop that enumerates TheParts.
-        HeaderText.Append(50 * TheParts.Count)
-        HeaderText.Append(""" ")
-        HeaderText.Append("id = ""svg2"" ")
-        HeaderText.Append("> ")
-        HeaderText.Append("<defs id=""defs4""> ")
-        HeaderText.Append("<style type=""text/css""> <![CDATA[&pnd;myshape { fill: green; stroke: blue; stroke-width: 3 } .nw {fill: white; } .nb {fill: black ; } &pnd;thisshape .nw { fill: green; stroke: purple; }  &pnd;thisshape .nb { fill: pink; stroke: blue; } ]]> </style>".Replace("&pnd;", "#"))
-        Dim HeaderDefsText = New StringBuilder
-        HeaderDefsText.Append("</defs> ")
+        Using context As New iswaEntities
+            If Not context.Connection.State = ConnectionState.Open Then
+                context.Connection.Open()
+            End If
+            Using Tx = context.Connection.BeginTransaction
+                Dim TheParts = From partstable In context.font_svg1_parts.Distinct
+                                Select partstable.xml
+                Dim DefsText As New StringBuilder
+                Dim MainDocText As New StringBuilder
+                Dim HeaderText As StringBuilder = New StringBuilder
+                HeaderText.Append("<?xml version=""1.0"" encoding=""UTF-8"" standalone=""no""?> ")
+                HeaderText.Append("<svg ")
+                HeaderText.Append("xmlns:svg = ""http://www.w3.org/2000/svg"" ")
+                HeaderText.Append("xmlns = ""http://www.w3.org/2000/svg"" ")
+                HeaderText.Append("xmlns:xlink = ""http://www.w3.org/1999/xlink"" ")
+                HeaderText.Append("width = ""100"" ")
+                HeaderText.Append("height = """)
+                ' Count runs its own query, separate from the loop that enumerates TheParts.
+                HeaderText.Append(50 * TheParts.Count)
+                HeaderText.Append(""" ")
+                HeaderText.Append("id = ""svg2"" ")
+                HeaderText.Append("> ")
+                HeaderText.Append("<defs id=""defs4""> ")
+                HeaderText.Append("<style type=""text/css""> <![CDATA[&pnd;myshape { fill: green; stroke: blue; stroke-width: 3 } .nw {fill: white; } .nb {fill: black ; } &pnd;thisshape .nw { fill: green; stroke: purple; }  &pnd;thisshape .nb { fill: pink; stroke: blue; } ]]> </style>".Replace("&pnd;", "#"))
+                Dim HeaderDefsText = New StringBuilder
+                HeaderDefsText.Append("</defs> ")
 
-        Dim TailDocText As New StringBuilder
-        TailDocText.Append("</svg> ")
-        Dim partsset = context.font_svg1_parts
-        Dim count As Integer = 0
-        For Each part In TheParts
-            count += 1
-            MainDocText.Append("<g transform=""translate(")
-            MainDocText.Append(50)
-            MainDocText.Append(" ")
-            MainDocText.Append((count) * 50)
-            MainDocText.Append(")"">")
-            MainDocText.Append(Lengthen(part))
-            MainDocText.Append("</g>")
+                Dim TailDocText As New StringBuilder
+                TailDocText.Append("</svg> ")
+                Dim partsset = context.font_svg1_parts
+                Dim count As Integer = 0
+                For Each part In TheParts
+                    count += 1
+                    MainDocText.Append("<g transform=""translate(")
+                    MainDocText.Append(50)
+                    MainDocText.Append(" ")
+                    MainDocText.Append((count) * 50)
+                    MainDocText.Append(")"">")
+                    MainDocText.Append(Lengthen(part))
+                    MainDocText.Append("</g>")
 
-        Next
+                Next
 
-        Dim SWriter As New StringWriter
+                Dim SWriter As New StringWriter
 
-        Using FileWriter As New StreamWriter("Parts.svg")
-            FileWriter.Write(HeaderText.ToString)
-            FileWriter.Write(DefsText.ToString)
-            FileWriter.Write(HeaderDefsText.ToString)
-            FileWriter.Write(MainDocText.ToString)
-            FileWriter.Write(TailDocText.ToString)
+                Using FileWriter As New StreamWriter("Parts.svg")
+                    FileWriter.Write(HeaderText.ToString)
+                    FileWriter.Write(DefsText.ToString)
+                    FileWriter.Write(HeaderDefsText.ToString)
+                    FileWriter.Write(MainDocText.ToString)
+                    FileWriter.Write(TailDocText.ToString)
+                End Using
+                MessageBox.Show("Finished")
+                Tx.Commit()
+            End Using
         End Using
-        MessageBox.Show("Finished")
-        Tx.Commit()
     End Sub
 End Class
