@@ -15,28 +15,28 @@ Public Class Refactor
 
     'Refactor and make a test page
     Private Sub btnRefactor_Click(sender As Object, e As EventArgs) Handles btnRefactor.Click
-        Using frm As New iswaEntities
+        Using context As New iswaEntities
             Dim FromId As Integer = 1
             Dim Qty As Integer = 40000
             Dim Tiny As Boolean = True
             ' ResetDatabase runs before the transaction is begun, so its deletes and the reload from
             ' font_svg1_original are not rolled back if a later step fails.
-            ResetDatabase(frm)
-            frm.SaveChanges()
-            If frm.Connection.State <> ConnectionState.Open Then
-                frm.Connection.Open()
+            ResetDatabase(context)
+            context.SaveChanges()
+            If context.Connection.State <> ConnectionState.Open Then
+                context.Connection.Open()
             End If
             ' The connection is opened first so that every SaveChanges in the passes runs on it,
             ' inside this one transaction.
-            Using Tx = frm.Connection.BeginTransaction
+            Using Tx = context.Connection.BeginTransaction
                 ' The passes must run in this order. Each pass re-queries font_svg1 and reads the glyph
                 ' text the previous pass rewrote. RefactorBaseFills reads the codeparts rows saved by
                 ' RefactorParts, and RefactorSymbols reads the bfid set by RefactorBaseFills.
-                RefactorParts(frm, FromId, Qty, Tiny)
-                RefactorBaseFills(frm, FromId, Qty, Tiny)
-                RefactorSymbols(frm, FromId, Qty, Tiny)
-                MakeTestPage(frm, "test.svg", FromId, Qty, Tiny)
-                frm.SaveChanges()
+                RefactorParts(context, FromId, Qty, Tiny)
+                RefactorBaseFills(context, FromId, Qty, Tiny)
+                RefactorSymbols(context, FromId, Qty, Tiny)
+                MakeTestPage(context, "test.svg", FromId, Qty, Tiny)
+                context.SaveChanges()
                 Tx.Commit()
                 MessageBox.Show("Finished")
             End Using
