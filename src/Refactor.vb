@@ -282,30 +282,30 @@ Public Class Refactor
                             ByVal code As Integer,
                             ByVal partid As Integer)
         ' Like the other counters, this one is Static, so codepartsid continues across calls.
-        Static cutpartsid As Integer = 0
-        Dim cutpartsheader = context.font_svg1_codeparts
-        cutpartsid += 1
-        Dim newcutpart = cutpartsheader.CreateObject
-        newcutpart.codepartsid = cutpartsid
-        newcutpart.code = code
-        newcutpart.partid = partid
-        cutpartsheader.AddObject(newcutpart)
+        Static codepartcounter As Integer = 0
+        Dim codepartsheader = context.font_svg1_codeparts
+        codepartcounter += 1
+        Dim newcodepart = codepartsheader.CreateObject
+        newcodepart.codepartsid = codepartcounter
+        newcodepart.code = code
+        newcodepart.partid = partid
+        codepartsheader.AddObject(newcodepart)
         context.SaveChanges()
     End Sub
 
     Private Sub AddtoBFParts(
                             ByVal context As iswaEntities,
                             ByVal bfid As Integer)
-        Dim cutparts = From m In context.font_svg1_codeparts
+        Dim codeparts = From m In context.font_svg1_codeparts
                         Where m.code = bfid Distinct
         Static bfpartid As Integer = 0
         Dim bfparts = context.font_svg1_bfp
-        For Each cutpart In cutparts
+        For Each codepart In codeparts
             Dim bfpart = bfparts.CreateObject
             bfpartid += 1
             bfpart.bfpid = bfpartid
-            bfpart.bfid = cutpart.code
-            bfpart.partid = cutpart.partid
+            bfpart.bfid = codepart.code
+            bfpart.partid = codepart.partid
             bfparts.AddObject(bfpart)
         Next
         context.SaveChanges()
