@@ -44,15 +44,15 @@ Public Class Refactor
     End Sub
 
     Private Sub ResetDatabase(context As iswaEntities)
-        Dim Delp = context.ExecuteStoreCommand("DELETE FROM font_svg1")
-        Dim Dels = context.ExecuteStoreCommand("DELETE FROM font_svg1_symbols")
-        Dim Delpart = context.ExecuteStoreCommand("DELETE FROM font_svg1_parts")
-        Dim Delp1 = context.ExecuteStoreCommand("DELETE FROM font_svg1_codeparts")
-        Dim Delbf = context.ExecuteStoreCommand("DELETE FROM font_svg1_basefills")
-        Dim Delbfp1 = context.ExecuteStoreCommand("DELETE FROM font_svg1_bfp")
+        context.ExecuteStoreCommand("DELETE FROM font_svg1")
+        context.ExecuteStoreCommand("DELETE FROM font_svg1_symbols")
+        context.ExecuteStoreCommand("DELETE FROM font_svg1_parts")
+        context.ExecuteStoreCommand("DELETE FROM font_svg1_codeparts")
+        context.ExecuteStoreCommand("DELETE FROM font_svg1_basefills")
+        context.ExecuteStoreCommand("DELETE FROM font_svg1_bfp")
         ' The trailing NULL fills the one column font_svg1 has beyond font_svg1_original. This
         ' insert only works while font_svg1 has exactly one more column.
-        Dim Insp = context.ExecuteStoreCommand("INSERT INTO font_svg1 SELECT *, NULL FROM font_svg1_original")
+        context.ExecuteStoreCommand("INSERT INTO font_svg1 SELECT *, NULL FROM font_svg1_original")
     End Sub
 
     Private Function SVGNameTable() As System.Xml.NameTable
@@ -255,11 +255,8 @@ Public Class Refactor
                               ByVal code As Integer,
                               ByVal Tiny As Boolean) As Integer?
 
-        Static bfcounter As Integer = 0
         'refactor basefills
         Dim basefillheader = context.font_svg1_basefills
-        Dim codepartsheader = context.font_svg1_codeparts
-        bfcounter += 1
         Dim newbaseFill = basefillheader.CreateObject
         removeattribute(node.ParentNode, "xmlns")
         ' The base fill is keyed by the code of the first glyph that used it, and that code is
@@ -420,8 +417,6 @@ Public Class Refactor
 
         GetMainDocument(context, MainDocText, FromId, LastId)
 
-        Dim SWriter As New StringWriter
-
         ' The file name is relative, so the file is written to the current working directory and
         ' overwrites any earlier file.
         Using FileWriter As New StreamWriter(Filename)
@@ -437,7 +432,6 @@ Public Class Refactor
 
     Private Sub GetMainDocument(context As iswaEntities, MainDocument As StringBuilder, FromId As Integer, LastId As Integer)
 
-        Dim partstable = context.font_svg1_parts
         ' The join keeps only codes still present in font_svg1. Each row shows the original glyph
         ' at x 0 and the refactored symbol "#c{code}" at x 50, with rows 50 units apart; the third
         ' row sits at y 150.
@@ -691,8 +685,6 @@ Public Class Refactor
         GetDefs(context, DefsText, FromCode, ToCode, True)
         GetSymbolsDocument(context, MainDocText, FromCode, ToCode)
 
-        Dim SWriter As New StringWriter
-
         Using FileWriter As New StreamWriter("Symbols " & FromCode & " - " & ToCode & ".svg")
             FileWriter.Write(HeaderText.ToString)
             FileWriter.Write(DefsText.ToString)
@@ -703,8 +695,6 @@ Public Class Refactor
     End Sub
 
     Private Sub GetSymbolsDocument(context As iswaEntities, MainDocument As StringBuilder, FromCode As Integer, ToCode As Integer)
-
-        Dim partstable = context.font_svg1_parts
 
         For i = FromCode To ToCode
             MainDocument.Append("<use xlink:href=""&pnd;".Replace("&pnd;", "#"))
@@ -772,8 +762,6 @@ Public Class Refactor
         GetDefs(context, DefsText, Codes, True)
         GetSymbolsDocument(context, MainDocText, Codes)
 
-        Dim SWriter As New StringWriter
-
         Using FileWriter As New StreamWriter("Symbols " & String.Join(Of Integer)(",", Codes) & ".svg")
             FileWriter.Write(HeaderText.ToString)
             FileWriter.Write(DefsText.ToString)
@@ -785,7 +773,6 @@ Public Class Refactor
 
     Private Sub GetSymbolsDocument(context As iswaEntities, MainDocument As StringBuilder, Codes As Integer())
 
-        Dim partstable = context.font_svg1_parts
         Dim count As Integer = 0
         For Each item In Codes
             count += 1
@@ -831,7 +818,6 @@ Public Class Refactor
 
                 Dim TailDocText As New StringBuilder
                 TailDocText.Append("</svg> ")
-                Dim partsset = context.font_svg1_parts
                 Dim count As Integer = 0
                 For Each part In TheParts
                     count += 1
@@ -844,8 +830,6 @@ Public Class Refactor
                     MainDocText.Append("</g>")
 
                 Next
-
-                Dim SWriter As New StringWriter
 
                 Using FileWriter As New StreamWriter("Parts.svg")
                     FileWriter.Write(HeaderText.ToString)
