@@ -717,7 +717,7 @@ Public Class Refactor
                 context.Connection.Open()
             End If
             Using Tx = context.Connection.BeginTransaction
-                Dim Codes As String() = TBCodes.Text.Split(CType(",", Char()))
+                Dim Codes As String() = TBCodes.Text.Split(","c)
                 ' The array keeps one slot per comma-separated item. Skipped non-numeric items leave
                 ' trailing zeros that are passed on; for example, "1,x,3" gives {1, 3, 0}.
                 Dim IntCodes(Codes.Length - 1) As Integer
